@@ -45,7 +45,14 @@ Namespace Microsoft.Practices.CompositeUI.WinForms
                 Controls.Add(control)
             End If
             control.BringToFront()
-            control.Show()
+            If TypeOf control Is Form AndAlso IsHandleCreated Then
+                ' Windows raises a form's Shown once the code that showed it is done with it; Mono
+                ' raises it inside Show. The form is made visible once the caller is done, so that
+                ' it loads and shows with what the caller set on it, as it would on Windows.
+                BeginInvoke(New MethodInvoker(Sub() If _smartParts.Contains(smartPart) Then control.Show()))
+            Else
+                control.Show()
+            End If
         End Sub
 
         Public Sub Close(ByVal smartPart As Object) Implements IWorkspace.Close

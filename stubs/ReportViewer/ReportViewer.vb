@@ -96,6 +96,7 @@ Namespace Microsoft.Reporting.WinForms
         Inherits TextBox
 
         Private ReadOnly _serverReport As New ServerReport()
+        Private _requested As Boolean
 
         Public Sub New()
             Multiline = True
@@ -115,8 +116,20 @@ Namespace Microsoft.Reporting.WinForms
             End Get
         End Property
 
-        ''' <summary>Shows the request the report server would get.</summary>
+        ''' <summary>Shows the request the report server would get. Like the real control, which
+        ''' asks the server in the background, it does so once the caller is done, with the
+        ''' credentials and parameters set by then.</summary>
         Public Sub RefreshReport()
+            _requested = True
+            If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf ShowRequest))
+        End Sub
+
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            If _requested Then BeginInvoke(New MethodInvoker(AddressOf ShowRequest))
+        End Sub
+
+        Private Sub ShowRequest()
             Dim request As New StringBuilder()
             request.AppendLine("Report server: " & Convert.ToString(_serverReport.ReportServerUrl))
             request.AppendLine("Report: " & _serverReport.ReportPath)
