@@ -113,8 +113,8 @@ Public Class ReportViewerView
 
     ''' <summary>
     ''' Binds the report navigator and picks and renders a default report. The navigator is hidden
-    ''' when there is no configuration. When the combination report is enabled it is prepared and
-    ''' the method returns at once.
+    ''' when there is no configuration. When the combination report is enabled it is the default,
+    ''' rendered at once.
     ''' </summary>
     Public Sub BindData() Implements IReportViewerView.BindData
 
@@ -138,9 +138,11 @@ Public Class ReportViewerView
                 If .ComboReportIn.HasValue AndAlso .ComboReportIn.Value Then
                     If _HRVAReportConfiguration.FIIn.Value Then
                         GetReportNameAndParameter("CBO")
+                        PopulateReport()
                         Exit Sub
                     Else
                         GetReportNameAndParameter("CBOEBT")
+                        PopulateReport()
                         Exit Sub
                     End If
                 End If

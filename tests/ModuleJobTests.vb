@@ -43,6 +43,9 @@ Public Class ModuleJobTests
             Assert.Null(host.Node("nodeVMEBTRSRReports"))
             Assert.Same(host.Node("nodeVNMonitoringitoringReports"), host.Node("VMClaimSubmissionErrors").Parent)
             Assert.NotNull(host.Node("FNAccountBalanceCorrection"))
+            Assert.NotNull(host.Node("OPEBTCardLAClinicAdjustments"))
+            Assert.NotNull(host.Node("nodeSAFarmersReports"))
+            Assert.NotNull(host.Node("VMUPCPLUAPLTypeList"))
         End Using
     End Sub
 

@@ -127,9 +127,14 @@ Public Class TopicListener
         Heard.Add("ShowBusinessAreaMessage:" & e.Data)
     End Sub
 
-    <EventSubscription("VMHighRiskVendorAnalysis"), EventSubscription("VMEBTHighRiskVendorAnalysis")> _
+    <EventSubscription("VMHighRiskVendorAnalysis")> _
     Public Sub OnHighRiskVendorAnalysis(ByVal sender As Object, ByVal e As EventArgs(Of String, String, String))
-        Heard.Add(e.Second & ":" & e.Third)
+        Heard.Add("VMHighRiskVendorAnalysis:" & e.Third)
+    End Sub
+
+    <EventSubscription("VMEBTHighRiskVendorAnalysis")> _
+    Public Sub OnEBTHighRiskVendorAnalysis(ByVal sender As Object, ByVal e As EventArgs(Of String, String, String))
+        Heard.Add("VMEBTHighRiskVendorAnalysis:" & e.Third)
     End Sub
 End Class
 
