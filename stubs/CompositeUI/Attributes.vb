@@ -54,7 +54,7 @@ Namespace Microsoft.Practices.CompositeUI.EventBroker
     Public Class EventPublicationAttribute
         Inherits Attribute
 
-        Public ReadOnly Topic As String
+        Friend ReadOnly Topic As String
 
         Public Sub New(ByVal topic As String)
             Me.Topic = topic
@@ -70,7 +70,7 @@ Namespace Microsoft.Practices.CompositeUI.EventBroker
     Public Class EventSubscriptionAttribute
         Inherits Attribute
 
-        Public ReadOnly Topic As String
+        Friend ReadOnly Topic As String
         Public Thread As ThreadOption = ThreadOption.Publisher
 
         Public Sub New(ByVal topic As String)

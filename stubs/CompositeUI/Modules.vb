@@ -43,7 +43,7 @@ Namespace Microsoft.Practices.CompositeUI.Services
     Public Class LoadedModuleInfo
         Private ReadOnly _assembly As Assembly
 
-        Public Sub New(ByVal [assembly] As Assembly)
+        Friend Sub New(ByVal [assembly] As Assembly)
             _assembly = [assembly]
         End Sub
 

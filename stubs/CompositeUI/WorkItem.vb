@@ -59,7 +59,7 @@ Namespace Microsoft.Practices.CompositeUI
             End Get
         End Property
 
-        Public ReadOnly Property Parent() As WorkItem
+        Friend ReadOnly Property Parent() As WorkItem
             Get
                 Return _parent
             End Get

@@ -19,13 +19,13 @@ Namespace Microsoft.Reporting.WinForms
             _value = value
         End Sub
 
-        Public ReadOnly Property Name() As String
+        Friend ReadOnly Property Name() As String
             Get
                 Return _name
             End Get
         End Property
 
-        Public ReadOnly Property Value() As String
+        Friend ReadOnly Property Value() As String
             Get
                 Return _value
             End Get
