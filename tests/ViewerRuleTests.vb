@@ -26,41 +26,37 @@ Public Class ViewerRuleTests
     End Function
 
     <Theory()> _
-    <InlineData(True, "ComboReportIn,ReportAIn", "VMFIHighRiskComboReport", "EndMonth,NbrMonths,SortbyCount,All,HRStdDevThresholdA,HRThresholdA,HRThresholdB,IntervalC,AboveThresholdC,HRThresholdC,AboveThresholdD,HRThresholdD,HRStdDevThresholdE,PeriodIntervalG,NbrPeriodsG,HRPctThresholdG,HRThresholdM,HRCountThresholdM,ReportAChecked,ReportBChecked,ReportCChecked,ReportDChecked,ReportEChecked,ReportGChecked,ReportMChecked,IncludeCVV")> _
-    <InlineData(True, "ReportAIn", "Extremely_Small_Variation_in_Food_Instrument_Prices_(A)", "EndMonth,NbrMonths,HRStdDevThreshold,HRPctThreshold,All,SortbyCount,Detail,IncludeCVV")> _
-    <InlineData(True, "ReportBIn", "Extremely_Large_Percent_of_Food_Instruments_Redeemed_at_the_Same_Price_(B)", "EndMonth,NbrMonths,HRPctThreshold,All,SortbyCount,Detail,IncludeCVV")> _
-    <InlineData(True, "ReportCIn", "Extremely_High_Average_Food_Instruments_Prices_(C)", "EndMonth,NbrMonths,IntervalPct,AboveThreshold,HRThreshold,All,SortbyCount,Detail,IncludeCVV")> _
-    <InlineData(True, "ReportDIn", "Extremely_Redeemed_Price_Higher_Than_Price_List_(D)", "EndMonth,NbrMonths,HRStdDevThreshold,HRPctThreshold,All,SortbyCount,Detail")> _
-    <InlineData(True, "ReportEIn", "Extremely_Large_Volume_of_High-Priced_Instrument_Prices_(E)", "EndMonth,NbrMonths,HRStdDevThreshold,All,SortbyCount,Detail,IncludeCVV")> _
-    <InlineData(True, "ReportGIn", "Extremely_Large_Increase_in_the_Dollar_Volume_of_FIs_Redeemed_Over_Time_(G)", "EndMonth,PeriodLevel,NbrPeriods,HRPctThreshold,All")> _
-    <InlineData(True, "ReportMIn", "Extremely_LargeNumber_of_Participant_(M)", "EndMonth,NbrMonths,HRThreshold,HRCountThreshold,All,SortbyCount,Detail")> _
-    <InlineData(False, "ComboReportIn,ReportMEBTIn", "VM_EBT_HRVA_ComboReport", "EndMonth,NbrMonths,SortbyCount,All,Detail,HRThresholdM,HRCountThresholdM,HRStdDevThresholdUPC,ReportMSelected,ReportUPCSelected,ReportSalesChange,PeriodLevel,NbrPeriods,HRPctThresholdSC,ReportOutsideHours,HRPctThresholdOut,HRCountThresholdOut,ReportARFD4,HRPctThresholdD4,D4Detail,ReportARFE2,HRPctThresholdE2,E2Detail,ReportClaimError,HRPctThresholdClaim,ClaimDetail")> _
-    <InlineData(False, "ReportMEBTIn", "Extremely_LargeNumber_of_Families_EBT_(M)", "EndMonth,NbrMonths,HRThreshold,HRCountThreshold,SortbyCount,All,Detail")> _
-    <InlineData(False, "ReportUPCEBTIn", "Extremely_Large_Volume_of_Variation_in_UPC_Prices", "EndMonth,NbrMonths,HRStdDevThreshold,All,SortbyCount,Detail")> _
-    <InlineData(False, "ReportOutHrsIn", "VM_EBT_PurchasedOutsideHours", "EndMonth,NbrMonths,HRPctThreshold,HRCountThreshold,SortbyCount,All,Detail")> _
-    <InlineData(False, "ReportARFD4In", "VM_EBT_HRVA_ARFD4Errors", "EndMonth,NbrMonths,HRPctThreshold,D4Detail,SortbyCount,All,Detail")> _
-    <InlineData(False, "RepARFE2In", "VM_EBT_HRVA_ARFE2Errors", "EndMonth,NbrMonths,HRPctThreshold,D4Detail,SortbyCount,All,Detail")> _
-    <InlineData(False, "ReportClaimIn", "VM_EBT_HRVA_ClaimFileErrors", "EndMonth,NbrMonths,HRPctThreshold,D4Detail,SortbyCount,All,Detail")> _
-    <InlineData(False, "ReportSalesChangeIn", "VM_EBT_HRVA_SalesChange", "EndMonth,PeriodLevel,NbrPeriods,HRPctThreshold,All")> _
-    Public Sub EachHighRiskReportHasItsNameAndParameters(ByVal fi As Boolean, ByVal flags As String, ByVal report As String, ByVal parameters As String)
+    <InlineData(True, "ComboReportIn,ReportAIn", "CBO,A", "VMFIHighRiskComboReport", "EndMonth,NbrMonths,SortbyCount,All,HRStdDevThresholdA,HRThresholdA,HRThresholdB,IntervalC,AboveThresholdC,HRThresholdC,AboveThresholdD,HRThresholdD,HRStdDevThresholdE,PeriodIntervalG,NbrPeriodsG,HRPctThresholdG,HRThresholdM,HRCountThresholdM,ReportAChecked,ReportBChecked,ReportCChecked,ReportDChecked,ReportEChecked,ReportGChecked,ReportMChecked,IncludeCVV")> _
+    <InlineData(True, "ReportAIn", "A", "Extremely_Small_Variation_in_Food_Instrument_Prices_(A)", "EndMonth,NbrMonths,HRStdDevThreshold,HRPctThreshold,All,SortbyCount,Detail,IncludeCVV")> _
+    <InlineData(True, "ReportBIn", "B", "Extremely_Large_Percent_of_Food_Instruments_Redeemed_at_the_Same_Price_(B)", "EndMonth,NbrMonths,HRPctThreshold,All,SortbyCount,Detail,IncludeCVV")> _
+    <InlineData(True, "ReportCIn", "C", "Extremely_High_Average_Food_Instruments_Prices_(C)", "EndMonth,NbrMonths,IntervalPct,AboveThreshold,HRThreshold,All,SortbyCount,Detail,IncludeCVV")> _
+    <InlineData(True, "ReportDIn", "D", "Extremely_Redeemed_Price_Higher_Than_Price_List_(D)", "EndMonth,NbrMonths,HRStdDevThreshold,HRPctThreshold,All,SortbyCount,Detail")> _
+    <InlineData(True, "ReportEIn", "E", "Extremely_Large_Volume_of_High-Priced_Instrument_Prices_(E)", "EndMonth,NbrMonths,HRStdDevThreshold,All,SortbyCount,Detail,IncludeCVV")> _
+    <InlineData(True, "ReportGIn", "G", "Extremely_Large_Increase_in_the_Dollar_Volume_of_FIs_Redeemed_Over_Time_(G)", "EndMonth,PeriodLevel,NbrPeriods,HRPctThreshold,All")> _
+    <InlineData(True, "ReportMIn", "M", "Extremely_LargeNumber_of_Participant_(M)", "EndMonth,NbrMonths,HRThreshold,HRCountThreshold,All,SortbyCount,Detail")> _
+    <InlineData(False, "ComboReportIn,ReportMEBTIn", "CBOEBT,MEBT", "VM_EBT_HRVA_ComboReport", "EndMonth,NbrMonths,SortbyCount,All,Detail,HRThresholdM,HRCountThresholdM,HRStdDevThresholdUPC,ReportMSelected,ReportUPCSelected,ReportSalesChange,PeriodLevel,NbrPeriods,HRPctThresholdSC,ReportOutsideHours,HRPctThresholdOut,HRCountThresholdOut,ReportARFD4,HRPctThresholdD4,D4Detail,ReportARFE2,HRPctThresholdE2,E2Detail,ReportClaimError,HRPctThresholdClaim,ClaimDetail")> _
+    <InlineData(False, "ReportMEBTIn", "MEBT", "Extremely_LargeNumber_of_Families_EBT_(M)", "EndMonth,NbrMonths,HRThreshold,HRCountThreshold,SortbyCount,All,Detail")> _
+    <InlineData(False, "ReportUPCEBTIn", "UPC", "Extremely_Large_Volume_of_Variation_in_UPC_Prices", "EndMonth,NbrMonths,HRStdDevThreshold,All,SortbyCount,Detail")> _
+    <InlineData(False, "ReportOutHrsIn", "POH", "VM_EBT_PurchasedOutsideHours", "EndMonth,NbrMonths,HRPctThreshold,HRCountThreshold,SortbyCount,All,Detail")> _
+    <InlineData(False, "ReportARFD4In", "ARFD4", "VM_EBT_HRVA_ARFD4Errors", "EndMonth,NbrMonths,HRPctThreshold,D4Detail,SortbyCount,All,Detail")> _
+    <InlineData(False, "RepARFE2In", "ARFE2", "VM_EBT_HRVA_ARFE2Errors", "EndMonth,NbrMonths,HRPctThreshold,D4Detail,SortbyCount,All,Detail")> _
+    <InlineData(False, "ReportClaimIn", "CFE", "VM_EBT_HRVA_ClaimFileErrors", "EndMonth,NbrMonths,HRPctThreshold,D4Detail,SortbyCount,All,Detail")> _
+    <InlineData(False, "ReportSalesChangeIn", "SC", "VM_EBT_HRVA_SalesChange", "EndMonth,PeriodLevel,NbrPeriods,HRPctThreshold,All")> _
+    Public Sub EachHighRiskReportIsListedWithItsCodeAndHasItsNameAndParameters(ByVal fi As Boolean, ByVal flags As String, ByVal listed As String, ByVal report As String, ByVal parameters As String)
         Using host As New ReportHost()
             Dim request As String = OpenAnalysis(host, fi, flags)
+            Assert.Equal(listed, String.Join(",", host.Viewers.Single().NavigatorUserControl1.cboNavigator.Items.Cast(Of cComboHelper)().Select(Function(r) r.Value)))
             Assert.Contains("Report: /TALMEBEX Reports/" & report & Environment.NewLine, request)
             Assert.Equal(parameters, ParameterNames(request))
         End Using
     End Sub
 
     <Theory()> _
-    <InlineData(True, "ReportCIn,ReportEIn", "C,E", "Extremely_High_Average_Food_Instruments_Prices_(C)")> _
-    <InlineData(True, "ComboReportIn,ReportAIn", "CBO,A", "VMFIHighRiskComboReport")> _
-    <InlineData(False, "ReportMEBTIn,ReportUPCEBTIn", "MEBT,UPC", "Extremely_LargeNumber_of_Families_EBT_(M)")> _
-    <InlineData(False, "ComboReportIn,ReportOutHrsIn", "CBOEBT,POH", "VM_EBT_HRVA_ComboReport")> _
-    Public Sub TheFamilysEnabledReportsAreListedAndTheDefaultIsRendered(ByVal fi As Boolean, ByVal flags As String, ByVal listed As String, ByVal report As String)
+    <InlineData(True, "ReportCIn,ReportEIn", "Extremely_High_Average_Food_Instruments_Prices_(C)")> _
+    <InlineData(False, "ReportMEBTIn,ReportUPCEBTIn", "Extremely_LargeNumber_of_Families_EBT_(M)")> _
+    Public Sub TheFirstEnabledReportOfTheFamilyIsTheDefault(ByVal fi As Boolean, ByVal flags As String, ByVal report As String)
         Using host As New ReportHost()
-            Dim request As String = OpenAnalysis(host, fi, flags)
-            Dim reports As ComboBox = host.Viewers.Single().NavigatorUserControl1.cboNavigator
-            Assert.Equal(listed, String.Join(",", reports.Items.Cast(Of cComboHelper)().Select(Function(r) r.Value)))
-            Assert.Contains("Report: /TALMEBEX Reports/" & report & Environment.NewLine, request)
+            Assert.Contains("Report: /TALMEBEX Reports/" & report & Environment.NewLine, OpenAnalysis(host, fi, flags))
         End Using
     End Sub
 
