@@ -102,7 +102,7 @@ Namespace Microsoft.Practices.CompositeUI
                 item = ctor.Invoke(ctor.GetParameters().Select(Function(p) Resolve(p.ParameterType)).ToArray())
             End If
             Inject(item)
-            _items.Join(item)
+            JoinTopics(item)
             Return item
         End Function
 
@@ -165,7 +165,6 @@ Namespace Microsoft.Practices.CompositeUI
     ''' <summary>Objects built in the work item; removing one takes it off its topics.</summary>
     Public Class ItemCollection
         Private ReadOnly _owner As WorkItem
-        Private ReadOnly _items As New List(Of Object)
 
         Friend Sub New(ByVal owner As WorkItem)
             _owner = owner
@@ -176,13 +175,7 @@ Namespace Microsoft.Practices.CompositeUI
         End Function
 
         Public Sub Remove(ByVal item As Object)
-            _items.Remove(item)
             _owner.LeaveTopics(item)
-        End Sub
-
-        Friend Sub Join(ByVal item As Object)
-            _items.Add(item)
-            _owner.JoinTopics(item)
         End Sub
     End Class
 
@@ -303,14 +296,13 @@ Namespace Microsoft.Practices.CompositeUI.EventBroker
             For Each subscription As Subscription In _subscriptions.Where(Function(s) s.Topic = topic).ToList()
                 If Not _subscriptions.Contains(subscription) Then Continue For
                 Dim args As Object() = {sender, e}
+                Dim failure As Exception = Nothing
                 If subscription.Thread = ThreadOption.UserInterface AndAlso Thread.CurrentThread IsNot _uiThread Then
-                    Dim failure As Exception = Nothing
                     _uiContext.Send(Sub(state) failure = Invoke(subscription, args), Nothing)
-                    If failure IsNot Nothing Then Throw failure
                 Else
-                    Dim failure As Exception = Invoke(subscription, args)
-                    If failure IsNot Nothing Then Throw failure
+                    failure = Invoke(subscription, args)
                 End If
+                If failure IsNot Nothing Then Throw failure
             Next
         End Sub
 
