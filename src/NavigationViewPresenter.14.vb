@@ -320,7 +320,7 @@ Partial Public Class NavigationViewPresenter
                     ' The incoming helpName is replaced with the code table help page before
                     ' the event is raised.
                     helpName = "/System_Administration_Reports/Code_Table_Report.htm"
-                    RaiseEvent LoadSAFarmersFMNPCheckActivityMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
+                    RaiseEvent LoadSACodeTableMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
 
                 Case nodeName.Equals("SAFMNPCheckActivity")

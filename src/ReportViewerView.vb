@@ -87,7 +87,7 @@ Public Class ReportViewerView
     ''' </summary>
     Private Sub BuildReportComboBox()
 
-        If _HRVAReportConfiguration.FIIn.Value Then
+        If _HRVAReportConfiguration.FIIn.HasValue AndAlso _HRVAReportConfiguration.FIIn.Value Then
 
             If _HRVAReportConfiguration.ComboReportIn.HasValue AndAlso _HRVAReportConfiguration.ComboReportIn.Value Then _dropDownLists.Add(New cComboHelper("CBO", "Combination Report"))
             If _HRVAReportConfiguration.ReportAIn.HasValue AndAlso _HRVAReportConfiguration.ReportAIn.Value Then _dropDownLists.Add(New cComboHelper("A", "Small Amount of Variation in FI prices (A)"))
@@ -123,8 +123,8 @@ Public Class ReportViewerView
         ' DisplayMember and ValueMember are set before the binding source is attached, so the
         ' combo binds to Description and Value from the start.
         NavigatorUserControl1.BindingSource = bsReports
-        ' This keeps only the first enabled FI report. Without the Not found guards, each later
-        ' enabled report would replace the earlier choice.
+        ' This keeps only the first enabled report of the family. Without the Not found guards,
+        ' each later enabled report would replace the earlier choice.
         Dim found As Boolean = False
         If _HRVAReportConfiguration Is Nothing Then
             NavigatorUserControl1.Visible = False
@@ -136,7 +136,7 @@ Public Class ReportViewerView
 
             With _HRVAReportConfiguration
                 If .ComboReportIn.HasValue AndAlso .ComboReportIn.Value Then
-                    If _HRVAReportConfiguration.FIIn.Value Then
+                    If _HRVAReportConfiguration.FIIn.HasValue AndAlso _HRVAReportConfiguration.FIIn.Value Then
                         GetReportNameAndParameter("CBO")
                         PopulateReport()
                         Exit Sub
@@ -148,7 +148,7 @@ Public Class ReportViewerView
                 End If
                 ' In the FI family the default is the first enabled report in the order A, B, C,
                 ' D, E, G, M. This matches the order of the dropdown.
-                If .FIIn.Value Then
+                If .FIIn.HasValue AndAlso .FIIn.Value Then
 
                     If .ReportAIn.HasValue AndAlso .ReportAIn.Value Then
                         GetReportNameAndParameter("A")
@@ -188,23 +188,23 @@ Public Class ReportViewerView
                         GetReportNameAndParameter("UPC")
                         found = True
                     End If
-                    If .ReportOutHrsIn.HasValue AndAlso .ReportOutHrsIn.Value Then
+                    If .ReportOutHrsIn.HasValue AndAlso .ReportOutHrsIn.Value AndAlso Not found Then
                         GetReportNameAndParameter("POH")
                         found = True
                     End If
-                    If .ReportARFD4In.HasValue AndAlso .ReportARFD4In.Value Then
+                    If .ReportARFD4In.HasValue AndAlso .ReportARFD4In.Value AndAlso Not found Then
                         GetReportNameAndParameter("ARFD4")
                         found = True
                     End If
-                    If .RepARFE2In.HasValue AndAlso .RepARFE2In.Value Then
+                    If .RepARFE2In.HasValue AndAlso .RepARFE2In.Value AndAlso Not found Then
                         GetReportNameAndParameter("ARFE2")
                         found = True
                     End If
-                    If .ReportClaimIn.HasValue AndAlso .ReportClaimIn.Value Then
+                    If .ReportClaimIn.HasValue AndAlso .ReportClaimIn.Value AndAlso Not found Then
                         GetReportNameAndParameter("CFE")
                         found = True
                     End If
-                    If .ReportSalesChangeIn.HasValue AndAlso .ReportSalesChangeIn.Value Then
+                    If .ReportSalesChangeIn.HasValue AndAlso .ReportSalesChangeIn.Value AndAlso Not found Then
                         GetReportNameAndParameter("SC")
                         found = True
                     End If
@@ -790,7 +790,7 @@ Public Class ReportViewerView
         ' first shown.
         hpHelp.SetHelpKeyword(Me, HelpFileName)
         MyBase.OnShown(e)
-        Dim found As Boolean = True
+        Dim found As Boolean = False
         If _HRVAReportConfiguration Is Nothing Then
             NavigatorUserControl1.Visible = False
         End If
@@ -801,7 +801,7 @@ Public Class ReportViewerView
 
             With _HRVAReportConfiguration
                 If .ComboReportIn IsNot Nothing AndAlso .ComboReportIn Then
-                    If _HRVAReportConfiguration.FIIn.Value Then
+                    If _HRVAReportConfiguration.FIIn.HasValue AndAlso _HRVAReportConfiguration.FIIn.Value Then
                         GetReportNameAndParameter("CBO")
                         Exit Sub
                     Else
@@ -809,7 +809,7 @@ Public Class ReportViewerView
                         Exit Sub
                     End If
                 End If
-                If .FIIn.Value Then
+                If .FIIn.HasValue AndAlso .FIIn.Value Then
 
                     If .ReportAIn IsNot Nothing AndAlso .ReportAIn Then
                         GetReportNameAndParameter("A")
@@ -845,25 +845,28 @@ Public Class ReportViewerView
                             GetReportNameAndParameter("MEBT")
                             found = True
                         End If
-                    If .ReportUPCEBTIn IsNot Nothing AndAlso .ReportUPCEBTIn AndAlso Not found Then GetReportNameAndParameter("UPC")
+                    If .ReportUPCEBTIn IsNot Nothing AndAlso .ReportUPCEBTIn AndAlso Not found Then
+                        GetReportNameAndParameter("UPC")
+                        found = True
+                    End If
 
-                    If .ReportOutHrsIn IsNot Nothing AndAlso .ReportOutHrsIn Then
+                    If .ReportOutHrsIn IsNot Nothing AndAlso .ReportOutHrsIn AndAlso Not found Then
                         GetReportNameAndParameter("POH")
                         found = True
                     End If
-                        If .ReportARFD4In IsNot Nothing AndAlso .ReportARFD4In Then
+                        If .ReportARFD4In IsNot Nothing AndAlso .ReportARFD4In AndAlso Not found Then
                             GetReportNameAndParameter("ARFD4")
                             found = True
                         End If
-                        If .RepARFE2In IsNot Nothing AndAlso .RepARFE2In Then
+                        If .RepARFE2In IsNot Nothing AndAlso .RepARFE2In AndAlso Not found Then
                             GetReportNameAndParameter("ARFE2")
                             found = True
                         End If
-                        If .ReportClaimIn IsNot Nothing AndAlso .ReportClaimIn Then
+                        If .ReportClaimIn IsNot Nothing AndAlso .ReportClaimIn AndAlso Not found Then
                             GetReportNameAndParameter("CFE")
                             found = True
                         End If
-                        If .ReportSalesChangeIn IsNot Nothing AndAlso .ReportSalesChangeIn Then
+                        If .ReportSalesChangeIn IsNot Nothing AndAlso .ReportSalesChangeIn AndAlso Not found Then
                             GetReportNameAndParameter("SC")
                             found = True
                         End If

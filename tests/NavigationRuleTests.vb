@@ -67,6 +67,15 @@ Public Class NavigationRuleTests
         End Using
     End Sub
 
+    <Fact()> _
+    Public Sub TheCodeTableLeafRaisesItsOwnTopic()
+        Using host As New ReportHost()
+            host.OpenTree()
+            host.SelectNode("SACodeTable")
+            Assert.Contains("SACodeTable:/System_Administration_Reports/Code_Table_Report.htm", host.Heard)
+        End Using
+    End Sub
+
     <Theory()> _
     <InlineData("FI", "VMHighRiskVendorAnalysis:/Vendor_Management_Reports/High_Risk_Vendor_Analysis_(FI)_Panel.htm")> _
     <InlineData("EBT", "VMEBTHighRiskVendorAnalysis:/Vendor_Management_Reports/High_Risk_Vendor_Analysis_(EBT)_Panel.htm")> _

@@ -127,6 +127,11 @@ Public Class TopicListener
         Heard.Add("ShowBusinessAreaMessage:" & e.Data)
     End Sub
 
+    <EventSubscription("SACodeTable")> _
+    Public Sub OnCodeTable(ByVal sender As Object, ByVal e As EventArgs(Of String, String, String))
+        Heard.Add("SACodeTable:" & e.Third)
+    End Sub
+
     <EventSubscription("VMHighRiskVendorAnalysis")> _
     Public Sub OnHighRiskVendorAnalysis(ByVal sender As Object, ByVal e As EventArgs(Of String, String, String))
         Heard.Add("VMHighRiskVendorAnalysis:" & e.Third)

@@ -9,7 +9,7 @@ Public Class ViewerRuleTests
 
     ''' <summary>Opens the high-risk analysis viewer for a configuration of the FI or EBT family
     ''' with the named flags on.</summary>
-    Private Shared Function OpenAnalysis(ByVal host As ReportHost, ByVal fi As Boolean, ByVal flags As String, Optional ByVal configure As Action(Of cHRVAReportConfiguration) = Nothing) As String
+    Private Shared Function OpenAnalysis(ByVal host As ReportHost, ByVal fi As Boolean?, ByVal flags As String, Optional ByVal configure As Action(Of cHRVAReportConfiguration) = Nothing) As String
         Dim configuration As New cHRVAReportConfiguration With {.ConfigurationNm = "Test", .FIIn = fi, .MonthsNr = 3, _
             .RepSlChgPeriodIntervalCd = "Q", .RepSlChgPeriodCd = "4"}
         For Each flag As String In flags.Split(","c)
@@ -54,7 +54,10 @@ Public Class ViewerRuleTests
     <Theory()> _
     <InlineData(True, "ReportCIn,ReportEIn", "Extremely_High_Average_Food_Instruments_Prices_(C)")> _
     <InlineData(False, "ReportMEBTIn,ReportUPCEBTIn", "Extremely_LargeNumber_of_Families_EBT_(M)")> _
-    Public Sub TheFirstEnabledReportOfTheFamilyIsTheDefault(ByVal fi As Boolean, ByVal flags As String, ByVal report As String)
+    <InlineData(False, "ReportUPCEBTIn,ReportOutHrsIn,ReportClaimIn", "Extremely_Large_Volume_of_Variation_in_UPC_Prices")> _
+    <InlineData(Nothing, "ReportMEBTIn,ReportSalesChangeIn", "Extremely_LargeNumber_of_Families_EBT_(M)")> _
+    <InlineData(Nothing, "ComboReportIn", "VM_EBT_HRVA_ComboReport")> _
+    Public Sub TheFirstEnabledReportOfTheFamilyIsTheDefault(ByVal fi As Boolean?, ByVal flags As String, ByVal report As String)
         Using host As New ReportHost()
             Assert.Contains("Report: /TALMEBEX Reports/" & report & Environment.NewLine, OpenAnalysis(host, fi, flags))
         End Using
