@@ -125,12 +125,8 @@ Public Class ModuleController
         ShowReportInViewer(e)
     End Sub
 
-    ''' <summary>
-    ''' The topic string is what publishers use, so the spelling of the method name has no
-    ''' effect on delivery.
-    ''' </summary>
     <EventSubscription("CSParticipationwithBenefitsbyPriority", Thread:=ThreadOption.UserInterface)> _
-    Public Sub OnShowCSAdministrativeParticitationwithBenefitsbyPriorityMessage(ByVal sender As Object, _
+    Public Sub OnShowCSAdministrativeParticipationwithBenefitsbyPriorityMessage(ByVal sender As Object, _
         ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
@@ -214,7 +210,7 @@ Public Class ModuleController
     End Sub
 
     <EventSubscription("CSPrevalenceOfNutritionRiskByLocalAgencyAndCounty", Thread:=ThreadOption.UserInterface)> _
-    Public Sub OnShowCSAssessmentPrevalenceofNutriitionRiskByLAandCountyMessage(ByVal sender As Object, _
+    Public Sub OnShowCSAssessmentPrevalenceofNutritionRiskByLAandCountyMessage(ByVal sender As Object, _
                                     ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
@@ -280,7 +276,7 @@ ByVal e As EventArgs(Of String, String, String))
     End Sub
 
     <EventSubscription("CSBreastfeedingPrevalencebyMaternalCharacteristics", Thread:=ThreadOption.UserInterface)> _
- Public Sub OnShowCSBreastfeedingBreastfeedingPrevalencebyMaterialCharacteristicsMessage(ByVal sender As Object, _
+ Public Sub OnShowCSBreastfeedingBreastfeedingPrevalencebyMaternalCharacteristicsMessage(ByVal sender As Object, _
 ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
@@ -373,7 +369,7 @@ ByVal e As EventArgs(Of String, String, String))
     End Sub
 
     <EventSubscription("CSFormulaFirstIntroduced", Thread:=ThreadOption.UserInterface)> _
-  Public Sub OnShowCSFoodBenefitFormulaFormulaFirstIntroducedMessage(ByVal sender As Object, _
+  Public Sub OnShowCSFoodBenefitFormulaFirstIntroducedMessage(ByVal sender As Object, _
                                  ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
@@ -490,13 +486,13 @@ Public Sub OnShowOPEBTUPCNotPurchasesReportMessage(ByVal sender As Object, _
     End Sub
 
     <EventSubscription("OPNonSerializedInventoryOrderReceivedSummary", Thread:=ThreadOption.UserInterface)> _
- Public Sub OnShowOPInventoryNonSerializedInventoryOrderRecievedSummaryReportMessage(ByVal sender As Object, _
+ Public Sub OnShowOPInventoryNonSerializedInventoryOrderReceivedSummaryReportMessage(ByVal sender As Object, _
          ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
 
     <EventSubscription("OPNonSerializedInventoryOrderReceivedDetail", Thread:=ThreadOption.UserInterface)> _
-    Public Sub OnShowOPInventoryNonSerializedInventoryOrderRecievedDetailReportMessage(ByVal sender As Object, _
+    Public Sub OnShowOPInventoryNonSerializedInventoryOrderReceivedDetailReportMessage(ByVal sender As Object, _
      ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
@@ -525,7 +521,7 @@ ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
     <EventSubscription("OPFamilyCustomerServiceLog", Thread:=ThreadOption.UserInterface)> _
-    Public Sub OnShowOPMonitoringFamilyCustomerServiceLogReportvMessage(ByVal sender As Object, _
+    Public Sub OnShowOPMonitoringFamilyCustomerServiceLogReportMessage(ByVal sender As Object, _
        ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
@@ -683,7 +679,7 @@ ByVal e As EventArgs(Of String, String, String))
 
 
     <EventSubscription("VMVendorList", Thread:=ThreadOption.UserInterface)> _
-    Public Sub OnShowVNMonitoringitoringAuthorizedVendorMessage(ByVal sender As Object, _
+    Public Sub OnShowVNMonitoringAuthorizedVendorMessage(ByVal sender As Object, _
         ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
@@ -910,19 +906,15 @@ ByVal e As EventArgs(Of String, String, String))
 
     ''' <summary>
     ''' The topic "VMVendorUPCPLUList" is handled by OnShowVMUPCList, while
-    ''' OnShowVMVendorUPCPLUList below handles "VMUPCPLUAPLTypeList". Match requests by topic
-    ''' string, not by method name.
+    ''' OnShowVMUPCPLUAPLTypeList below handles "VMUPCPLUAPLTypeList".
     ''' </summary>
     <EventSubscription("VMVendorUPCPLUList", Thread:=ThreadOption.UserInterface)> _
 Public Sub OnShowVMUPCList(ByVal sender As Object, _
 ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
-    ''' <summary>
-    ''' Handles "VMUPCPLUAPLTypeList", not the vendor UPC/PLU list its method name suggests.
-    ''' </summary>
     <EventSubscription("VMUPCPLUAPLTypeList", Thread:=ThreadOption.UserInterface)> _
-Public Sub OnShowVMVendorUPCPLUList(ByVal sender As Object, _
+Public Sub OnShowVMUPCPLUAPLTypeList(ByVal sender As Object, _
 ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub
@@ -932,7 +924,7 @@ ByVal e As EventArgs(Of String, String, String))
     ''' handlers.
     ''' </summary>
     <EventSubscription("VMVendorAPLTypeList", Thread:=ThreadOption.UserInterface)> _
-Public Sub OnShowVMVendorAPLTypList(ByVal sender As Object, _
+Public Sub OnShowVMVendorAPLTypeList(ByVal sender As Object, _
 ByVal e As EventArgs(Of String, String, String))
         ShowReportInViewer(e)
     End Sub

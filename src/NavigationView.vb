@@ -178,7 +178,7 @@ Public Class NavigationView
         Dim bEBTDeliveryMethod As Boolean = _presenter.ebtDeliveryMethod.ToUpper = "Online".ToUpper
         ' True when card inventory is NOT kept in the system; the two card inventory reports are
         ' then removed.
-        Dim bcardInvounUsingInWicSystem As Boolean = _presenter.cardInventoryIsInWICSystem.ToUpper = "NO".ToUpper
+        Dim bCardInventoryNotInWicSystem As Boolean = _presenter.cardInventoryIsInWICSystem.ToUpper = "NO".ToUpper
         ' True when the farmers' market is NOT used; the whole Farmers' Market group is then
         ' removed.
         Dim bFarmerMarket As Boolean = _presenter.useFarmersMarket.ToUpper = "NO".ToUpper
@@ -303,7 +303,7 @@ Public Class NavigationView
                 theTreeNode.Remove()
             End If
 
-            If bcardInvounUsingInWicSystem Then
+            If bCardInventoryNotInWicSystem Then
 
                 theTreeNode = FindNodeByNodeName(tvwReportMenu.Nodes, "OPEBTCardLAClinicAdjustments")
                 If theTreeNode IsNot Nothing Then

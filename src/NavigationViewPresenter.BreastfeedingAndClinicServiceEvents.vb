@@ -48,12 +48,8 @@ Partial Public Class NavigationViewPresenter
     <EventPublication("CSBreastfeedingPrevalencebyBFPCContacts", PublicationScope.Global)> _
     Public Event LoadCSBreastfeedingBreastfeedingPrevalencebyBFPCContactsMessage As EventHandler(Of EventArgs(Of String, String, String))
 
-    ''' <summary>
-    ''' The event name and the topic are spelled differently here. Only the topic string is matched
-    ''' by subscribers, so leave it as it is.
-    ''' </summary>
     <EventPublication("CSBreastfeedingPrevalencebyMaternalCharacteristics", PublicationScope.Global)> _
-    Public Event LoadCSBreastfeedingBreastfeedingPrevalencebyMaterialCharacteristicsMessage As EventHandler(Of EventArgs(Of String, String, String))
+    Public Event LoadCSBreastfeedingBreastfeedingPrevalencebyMaternalCharacteristicsMessage As EventHandler(Of EventArgs(Of String, String, String))
 
     <EventPublication("CSExclusivelyBreastfeedingandFormulaIssuance", PublicationScope.Global)> _
     Public Event LoadCSBreastfeedingExclusivelyBreastfeedingandFormulaIssuanceMessage As EventHandler(Of EventArgs(Of String, String, String))

@@ -50,9 +50,9 @@ Partial Public Class NavigationViewPresenter
     Public Event LoadOPReceivedNotVerifiedCardInventory As EventHandler(Of EventArgs(Of String, String, String))
 
     <EventPublication("OPNonSerializedInventoryOrderReceivedSummary", PublicationScope.Global)>
-    Public Event LoadOPInventoryNonSerializedInventoryOrderRecievedSummaryReportMessage As EventHandler(Of EventArgs(Of String, String, String))
+    Public Event LoadOPInventoryNonSerializedInventoryOrderReceivedSummaryReportMessage As EventHandler(Of EventArgs(Of String, String, String))
     <EventPublication("OPNonSerializedInventoryOrderReceivedDetail", PublicationScope.Global)>
-    Public Event LoadOPInventoryNonSerializedInventoryOrderRecievedDetailReportMessage As EventHandler(Of EventArgs(Of String, String, String))
+    Public Event LoadOPInventoryNonSerializedInventoryOrderReceivedDetailReportMessage As EventHandler(Of EventArgs(Of String, String, String))
     <EventPublication("OPSerializedInventory", PublicationScope.Global)>
     Public Event LoadOPInventorySerializedInventoryReportMessage As EventHandler(Of EventArgs(Of String, String, String))
 

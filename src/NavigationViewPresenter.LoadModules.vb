@@ -69,7 +69,7 @@ Partial Public Class NavigationViewPresenter
 
 
                 Case nodeName.Equals("CSParticipationwithBenefitsbyPriority")
-                    RaiseEvent LoadCSAdministrativeParticitationwithBenefitsbyPriorityMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
+                    RaiseEvent LoadCSAdministrativeParticipationwithBenefitsbyPriorityMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
 
                 Case nodeName.Equals("CSTerminatedbySystem")
@@ -123,7 +123,7 @@ Partial Public Class NavigationViewPresenter
                     RaiseEvent LoadCSAssessmentHighRiskNutritionEducationMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
                 Case nodeName.Equals("CSPrevalenceOfNutritionRiskByLocalAgencyAndCounty")
-                    RaiseEvent LoadCSAssessmentPrevalenceofNutriitionRiskByLAandCountyMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
+                    RaiseEvent LoadCSAssessmentPrevalenceofNutritionRiskByLAandCountyMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
                 Case nodeName.Equals("CSBFPCContactsDetailbyTopic")
                     RaiseEvent LoadCSBreastfeedingBFPCContactsDetailbyReferralTopicMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
@@ -155,7 +155,7 @@ Partial Public Class NavigationViewPresenter
 
                 Case nodeName.Equals("CSBreastfeedingPrevalencebyMaternalCharacteristics")
 
-                    RaiseEvent LoadCSBreastfeedingBreastfeedingPrevalencebyMaterialCharacteristicsMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
+                    RaiseEvent LoadCSBreastfeedingBreastfeedingPrevalencebyMaternalCharacteristicsMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
 
                 Case nodeName.Equals("CSExclusivelyBreastfeedingandFormulaIssuance")
@@ -261,11 +261,11 @@ Partial Public Class NavigationViewPresenter
                     RaiseEvent LoadOPEBTLACountSummary(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
                 Case nodeName.Equals("OPNonSerializedInventoryOrderReceivedSummary")
-                    RaiseEvent LoadOPInventoryNonSerializedInventoryOrderRecievedSummaryReportMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
+                    RaiseEvent LoadOPInventoryNonSerializedInventoryOrderReceivedSummaryReportMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
 
                 Case nodeName.Equals("OPNonSerializedInventoryOrderReceivedDetail")
-                    RaiseEvent LoadOPInventoryNonSerializedInventoryOrderRecievedDetailReportMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
+                    RaiseEvent LoadOPInventoryNonSerializedInventoryOrderReceivedDetailReportMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
                 Case nodeName.Equals("OPSerializedInventory")
                     RaiseEvent LoadOPInventorySerializedInventoryReportMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
@@ -280,7 +280,7 @@ Partial Public Class NavigationViewPresenter
                     RaiseEvent LoadOPMonitoringCombineAndAverageTailoredPackage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
                 Case nodeName.Equals("OPFamilyCustomerServiceLog")
-                    RaiseEvent LoadOPMonitoringFamilyCustomerServiceLogReportvMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
+                    RaiseEvent LoadOPMonitoringFamilyCustomerServiceLogReportMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
                 Case nodeName.Equals("OPInterstateDualParticipation")
                     RaiseEvent LoadOPMonitoringInterstateDualParticipationReportMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
@@ -388,7 +388,7 @@ Partial Public Class NavigationViewPresenter
 
 
                 Case nodeName.Equals("VMVendorList")
-                    RaiseEvent LoadVNMonitoringitoringAuthorizedVendorMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
+                    RaiseEvent LoadVNMonitoringAuthorizedVendorMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))
 
                 Case nodeName.Equals("VMVendorAuthorizationsActionsScheduledandCompleted")
                     RaiseEvent LoadVNMonitoringVendorAuthorizationsActionsScheduledandCompletedMessage(Me, New EventArgs(Of String, String, String)(textName, nodeName, helpName))

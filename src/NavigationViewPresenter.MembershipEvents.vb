@@ -111,7 +111,7 @@ Partial Public Class NavigationViewPresenter
 #Region "Assessment - Prevalence of Nutrition Risk by Local Agency and County"
 
     <EventPublication("CSPrevalenceOfNutritionRiskByLocalAgencyAndCounty", PublicationScope.Global)> _
-    Public Event LoadCSAssessmentPrevalenceofNutriitionRiskByLAandCountyMessage As EventHandler(Of EventArgs(Of String, String, String))
+    Public Event LoadCSAssessmentPrevalenceofNutritionRiskByLAandCountyMessage As EventHandler(Of EventArgs(Of String, String, String))
 
 #End Region
 

@@ -26,7 +26,7 @@ Partial Public Class NavigationViewPresenter
     Public Event LoadOPMonitoringCombineAndAverageTailoredPackage As EventHandler(Of EventArgs(Of String, String, String))
 
     <EventPublication("OPFamilyCustomerServiceLog", PublicationScope.Global)> _
-    Public Event LoadOPMonitoringFamilyCustomerServiceLogReportvMessage As EventHandler(Of EventArgs(Of String, String, String))
+    Public Event LoadOPMonitoringFamilyCustomerServiceLogReportMessage As EventHandler(Of EventArgs(Of String, String, String))
 
     <EventPublication("OPInterstateDualParticipation", PublicationScope.Global)> _
     Public Event LoadOPMonitoringInterstateDualParticipationReportMessage As EventHandler(Of EventArgs(Of String, String, String))

@@ -121,7 +121,7 @@ Partial Public Class NavigationViewPresenter
     <EventPublication("CSIneligibleByIncome", PublicationScope.Global)> Public Event LoadCSAdministrativeIneligibleByIncomeMessage As EventHandler(Of EventArgs(Of String, String, String))
     <EventPublication("CSIneligible", PublicationScope.Global)> Public Event LoadCSAdministrativeIneligibleMessage As EventHandler(Of EventArgs(Of String, String, String))
     <EventPublication("CSParticipationwithBenefits", PublicationScope.Global)> Public Event LoadCSAdministrativeParticipationwithBenefitsMessage As EventHandler(Of EventArgs(Of String, String, String))
-    <EventPublication("CSParticipationwithBenefitsbyPriority", PublicationScope.Global)> Public Event LoadCSAdministrativeParticitationwithBenefitsbyPriorityMessage As EventHandler(Of EventArgs(Of String, String, String))
+    <EventPublication("CSParticipationwithBenefitsbyPriority", PublicationScope.Global)> Public Event LoadCSAdministrativeParticipationwithBenefitsbyPriorityMessage As EventHandler(Of EventArgs(Of String, String, String))
     <EventPublication("CSTerminatedbySystem", PublicationScope.Global)> Public Event LoadCSAdministrativeTerminatedbySystemMessage As EventHandler(Of EventArgs(Of String, String, String))
     <EventPublication("CSTerminationbySystemPending", PublicationScope.Global)> Public Event LoadCSAdministrativeTerminationbySystemPendingMessage As EventHandler(Of EventArgs(Of String, String, String))
 #End Region

@@ -27,7 +27,7 @@ Partial Public Class NavigationViewPresenter
     ''' This event name does not echo its topic. Subscribers depend only on the topic string.
     ''' </summary>
     <EventPublication("VMVendorList")> _
-    Public Event LoadVNMonitoringitoringAuthorizedVendorMessage As EventHandler(Of EventArgs(Of String, String, String))
+    Public Event LoadVNMonitoringAuthorizedVendorMessage As EventHandler(Of EventArgs(Of String, String, String))
 
 
     <EventPublication("VMVendorAuthorizationsActionsScheduledandCompleted")> _

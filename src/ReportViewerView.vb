@@ -501,8 +501,8 @@ Public Class ReportViewerView
                 End With
                 'Common Report Parameters
                 Dim rpReportMSelected As New ReportParameter("ReportMSelected", CStr(rpFIRptM))
-                Dim rpHRCountThresholdM As New ReportParameter("HRThresholdM", CStr(rpHRThresholdPercentM))
-                Dim rpHRPercentThresholdM As New ReportParameter("HRCountThresholdM", CStr(rpHRThresholdCountM))
+                Dim rpHRPercentThresholdM As New ReportParameter("HRThresholdM", CStr(rpHRThresholdPercentM))
+                Dim rpHRCountThresholdM As New ReportParameter("HRCountThresholdM", CStr(rpHRThresholdCountM))
                 Dim rpHRStdDevThresholdUPC As New ReportParameter("HRStdDevThresholdUPC", CStr(rpStdDevUPCEBT))
                 Dim rpReportUPCSelected As New ReportParameter("ReportUPCSelected", CStr(rpEBTUPCMon))
                 'SalesChange, VMOutofHours, ARFD4, ARFE2, Claim Report Paramters
@@ -533,7 +533,7 @@ Public Class ReportViewerView
                 Dim rpClaimDetail As New ReportParameter("ClaimDetail", CStr(rpClaimFileDetail))
 
                 _ReportName = "VM_EBT_HRVA_ComboReport"
-                _paramList = New ReportParameter() {rpEndMonth, rpNbrMonths, rpSortbyCount, rpAll, rpDetail, rpHRCountThresholdM, rpHRPercentThresholdM, rpHRStdDevThresholdUPC, rpReportMSelected, rpReportUPCSelected, _
+                _paramList = New ReportParameter() {rpEndMonth, rpNbrMonths, rpSortbyCount, rpAll, rpDetail, rpHRPercentThresholdM, rpHRCountThresholdM, rpHRStdDevThresholdUPC, rpReportMSelected, rpReportUPCSelected, _
                  rpReportSalesChangeMon, rpPeriodIntervalG, rpNbrPeriodsG, rpHRPercentThresholdA, rpReportOutsideHoursMon, rpAboveThresholdC, rpMHRThresholdM, rpReportD4Mon, rpHRPercentThresholdD4, rpD4Detail, _
                  rpReportE2Mon, rpHRPercentThresholdE2, rpE2Detail, rpClaimErrorsMon, rpHRPercentThresholdClaim, rpClaimDetail}
 
