@@ -225,17 +225,17 @@ Public Class ReportViewerView
         Dim rpNbrMonths As New ReportParameter("NbrMonths", CStr(_HRVAReportConfiguration.MonthsNr))
         ' Passed as the text "True" or "False". It is True only when the trimmed SortOrderCd is
         ' exactly "CNT".
-        Dim rpSortbyCount As New ReportParameter("SortbyCount", CStr(IIf(Trim(_HRVAReportConfiguration.SortOrderCd) = "CNT", True, False)))
+        Dim rpSortbyCount As New ReportParameter("SortbyCount", CStr(Trim(_HRVAReportConfiguration.SortOrderCd) = "CNT"))
         ' True only when the trimmed HRReportTypeCd is exactly "ALL". Any other code, including
         ' lowercase, gives "False".
-        Dim rpAll As New ReportParameter("All", CStr((IIf(Trim(_HRVAReportConfiguration.HRReportTypeCd) = "ALL", True, False))))
+        Dim rpAll As New ReportParameter("All", CStr(Trim(_HRVAReportConfiguration.HRReportTypeCd) = "ALL"))
         Dim bDetail As Boolean = False
         Dim bIncludeCVV As Boolean = False
         ' A flag that is Nothing counts as False, so a configuration without a detail setting
         ' produces summary output.
-        If _HRVAReportConfiguration.DetailReportIn IsNot Nothing AndAlso _HRVAReportConfiguration.DetailReportIn IsNot Nothing Then bDetail = CBool(_HRVAReportConfiguration.DetailReportIn)
+        If _HRVAReportConfiguration.DetailReportIn IsNot Nothing Then bDetail = CBool(_HRVAReportConfiguration.DetailReportIn)
         Dim rpDetail As New ReportParameter("Detail", CStr(bDetail))
-        If _HRVAReportConfiguration.IncludeCVVIn IsNot Nothing AndAlso _HRVAReportConfiguration.IncludeCVVIn IsNot Nothing Then bIncludeCVV = CBool(_HRVAReportConfiguration.IncludeCVVIn)
+        If _HRVAReportConfiguration.IncludeCVVIn IsNot Nothing Then bIncludeCVV = CBool(_HRVAReportConfiguration.IncludeCVVIn)
         Dim IncludeCVV As New ReportParameter("IncludeCVV", CStr(bIncludeCVV))
 
         'Report-Specific Parameters
@@ -265,7 +265,7 @@ Public Class ReportViewerView
         Dim dAboveThresholdD As Double = 0
         Dim iHRThresholdD As Integer = 0
         Dim dHRThresholdE As Double = 0
-        Dim sPeriodIntervalG As String = 0
+        Dim sPeriodIntervalG As String = "0"
         Dim iPeriodG As Integer = 0
         Dim iHRThresholdG As Integer = 0
         Dim iHRCount As Integer = 0
@@ -275,80 +275,79 @@ Public Class ReportViewerView
             ' Convert.ToBoolean on a number is True for any non-zero value, so this test means
             ' "set and non-zero". For example, 1.5 gives 1.5 and 0 leaves the default of 0. The
             ' same pattern is used for the D, E and M thresholds below.
-            If _HRVAReportConfiguration.RepAHRStdDevThreshold IsNot Nothing AndAlso Convert.ToBoolean(_HRVAReportConfiguration.RepAHRStdDevThreshold) Then
+            If Convert.ToBoolean(_HRVAReportConfiguration.RepAHRStdDevThreshold) Then
                 dHRStdDevThresholdA = Convert.ToDouble(_HRVAReportConfiguration.RepAHRStdDevThreshold)
             End If
         End If
         If _HRVAReportConfiguration.RepAHRpercentThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepAHRpercentThreshold IsNot Nothing AndAlso _HRVAReportConfiguration.RepAHRpercentThreshold <> 0 Then
+            If _HRVAReportConfiguration.RepAHRpercentThreshold <> 0 Then
                 iHRPercentThresholdA = _HRVAReportConfiguration.RepAHRpercentThreshold
             End If
         End If
 
         If _HRVAReportConfiguration.RepBHRPercentThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepBHRPercentThreshold IsNot Nothing AndAlso _HRVAReportConfiguration.RepBHRPercentThreshold <> 0 Then
+            If _HRVAReportConfiguration.RepBHRPercentThreshold <> 0 Then
                 iHRThresholdB = _HRVAReportConfiguration.RepBHRPercentThreshold
             End If
         End If
 
         If _HRVAReportConfiguration.RepCIntervalNr IsNot Nothing Then
-            If _HRVAReportConfiguration.RepCIntervalNr IsNot Nothing AndAlso _HRVAReportConfiguration.RepCIntervalNr <> 0 Then
+            If _HRVAReportConfiguration.RepCIntervalNr <> 0 Then
                 iIntervalC = _HRVAReportConfiguration.RepCIntervalNr
             End If
         End If
         If _HRVAReportConfiguration.RepCAboveThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepCAboveThreshold IsNot Nothing AndAlso _HRVAReportConfiguration.RepCAboveThreshold <> 0 Then
+            If _HRVAReportConfiguration.RepCAboveThreshold <> 0 Then
                 iAboveThresholdC = _HRVAReportConfiguration.RepCAboveThreshold
             End If
         End If
         If _HRVAReportConfiguration.RepCHRpercentThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepCHRpercentThreshold IsNot Nothing AndAlso _HRVAReportConfiguration.RepCHRpercentThreshold <> 0 Then
+            If _HRVAReportConfiguration.RepCHRpercentThreshold <> 0 Then
                 iHRThresholdC = _HRVAReportConfiguration.RepCHRpercentThreshold
             End If
         End If
 
         If _HRVAReportConfiguration.RepDAboveStdDev IsNot Nothing Then
-            If _HRVAReportConfiguration.RepDAboveStdDev IsNot Nothing AndAlso Convert.ToBoolean(_HRVAReportConfiguration.RepDAboveStdDev) Then
+            If Convert.ToBoolean(_HRVAReportConfiguration.RepDAboveStdDev) Then
                 dAboveThresholdD = Convert.ToDouble(_HRVAReportConfiguration.RepDAboveStdDev)
             End If
         End If
         If _HRVAReportConfiguration.RepDHRpercentThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepDHRpercentThreshold IsNot Nothing AndAlso _HRVAReportConfiguration.RepDHRpercentThreshold <> 0 Then
+            If _HRVAReportConfiguration.RepDHRpercentThreshold <> 0 Then
                 iHRThresholdD = _HRVAReportConfiguration.RepDHRpercentThreshold
             End If
         End If
 
         If _HRVAReportConfiguration.RepEHRstdDevThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepEHRstdDevThreshold IsNot Nothing AndAlso Convert.ToBoolean(_HRVAReportConfiguration.RepEHRstdDevThreshold) Then
+            If Convert.ToBoolean(_HRVAReportConfiguration.RepEHRstdDevThreshold) Then
                 dHRThresholdE = Convert.ToDouble(_HRVAReportConfiguration.RepEHRstdDevThreshold)
             End If
         End If
 
         ' In Visual Basic, Nothing compares equal to "", so a missing period code also leaves the
-        ' default. That default is the string "0", because the integer 0 was converted when the
-        ' variable was declared.
+        ' default, the string "0".
         If Not _HRVAReportConfiguration.RepGPeriodIntervalCd = "" Then
 
             sPeriodIntervalG = _HRVAReportConfiguration.RepGPeriodIntervalCd
         End If
         If _HRVAReportConfiguration.RepGPeriodNr IsNot Nothing Then
-            If _HRVAReportConfiguration.RepGPeriodNr IsNot Nothing AndAlso _HRVAReportConfiguration.RepGPeriodNr <> 0 Then
+            If _HRVAReportConfiguration.RepGPeriodNr <> 0 Then
                 iPeriodG = _HRVAReportConfiguration.RepGPeriodNr
             End If
         End If
         If _HRVAReportConfiguration.RepGHRVariancePercentThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepGHRVariancePercentThreshold IsNot Nothing AndAlso _HRVAReportConfiguration.RepGHRVariancePercentThreshold <> 0 Then
+            If _HRVAReportConfiguration.RepGHRVariancePercentThreshold <> 0 Then
                 iHRThresholdG = _HRVAReportConfiguration.RepGHRVariancePercentThreshold
             End If
         End If
 
         If _HRVAReportConfiguration.RepMHRRstdDevThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepMHRRstdDevThreshold IsNot Nothing AndAlso _HRVAReportConfiguration.RepMHRRstdDevThreshold <> 0 Then
+            If _HRVAReportConfiguration.RepMHRRstdDevThreshold <> 0 Then
                 iHRCount = _HRVAReportConfiguration.RepMHRRstdDevThreshold
             End If
         End If
         If _HRVAReportConfiguration.RepMHRpercentThreshold IsNot Nothing Then
-            If _HRVAReportConfiguration.RepMHRpercentThreshold IsNot Nothing AndAlso Convert.ToBoolean(_HRVAReportConfiguration.RepMHRpercentThreshold) Then
+            If Convert.ToBoolean(_HRVAReportConfiguration.RepMHRpercentThreshold) Then
                 dHRThresholdM = Convert.ToDouble(_HRVAReportConfiguration.RepMHRpercentThreshold)
             End If
         End If
@@ -393,7 +392,7 @@ Public Class ReportViewerView
                 rpAboveThresholdD = New ReportParameter("AboveThresholdD", CStr(dAboveThresholdD))
                 rpHRThresholdD = New ReportParameter("HRThresholdD", CStr(iHRThresholdD))
                 rpAboveThresholdE = New ReportParameter("HRStdDevThresholdE", CStr(dHRThresholdE))
-                rpPeriodIntervalG = New ReportParameter("PeriodIntervalG", CStr(sPeriodIntervalG))
+                rpPeriodIntervalG = New ReportParameter("PeriodIntervalG", sPeriodIntervalG)
                 rpNbrPeriodsG = New ReportParameter("NbrPeriodsG", CStr(iPeriodG))
                 rpHRThresholdG = New ReportParameter("HRPctThresholdG", CStr(iHRThresholdG))
                 rpMHRCount = New ReportParameter("HRCountThresholdM", CStr(iHRCount))
@@ -444,7 +443,7 @@ Public Class ReportViewerView
                 _ReportName = "Extremely_Large_Volume_of_High-Priced_Instrument_Prices_(E)"
                 _paramList = New ReportParameter() {rpEndMonth, rpNbrMonths, rpHRvarianceThresholdA, rpAll, rpSortbyCount, rpDetail, IncludeCVV}
             Case "G"
-                rpPeriodIntervalG = New ReportParameter("PeriodLevel", CStr(sPeriodIntervalG))
+                rpPeriodIntervalG = New ReportParameter("PeriodLevel", sPeriodIntervalG)
                 rpNbrPeriodsG = New ReportParameter("NbrPeriods", CStr(iPeriodG))
                 rpHRPercentThresholdA = New ReportParameter("HRPctThreshold", CStr(iHRThresholdG))
                 _ReportName = "Extremely_Large_Increase_in_the_Dollar_Volume_of_FIs_Redeemed_Over_Time_(G)"
@@ -512,7 +511,7 @@ Public Class ReportViewerView
                 ' When no interval is configured, PeriodLevel gets a single space rather than an
                 ' empty string.
                 If Not String.IsNullOrWhiteSpace(rpPeriodicity) Then
-                    rpPeriodIntervalG = New ReportParameter("PeriodLevel", CStr(rpPeriodicity))
+                    rpPeriodIntervalG = New ReportParameter("PeriodLevel", rpPeriodicity)
                 Else
                     rpPeriodIntervalG = New ReportParameter("PeriodLevel", " ")
                 End If
@@ -577,7 +576,6 @@ Public Class ReportViewerView
                 rpAboveThresholdC = New ReportParameter("HRPctThreshold", CStr(dHRPctThresholdD4))
                 Dim rpDetailCodeD4 As Boolean = False
                 If bDetail AndAlso Not String.IsNullOrEmpty(_HRVAReportConfiguration.RepARFD4DetailCd) Then
-                    Dim sDetailCode As String = _HRVAReportConfiguration.RepARFD4DetailCd
                     If _HRVAReportConfiguration.RepARFD4DetailCd.ToLower().Contains("file") Then rpDetailCodeD4 = True
                 End If
 
@@ -623,7 +621,7 @@ Public Class ReportViewerView
 
                 If _HRVAReportConfiguration.RepSlChgHRVariancePercentThreshold IsNot Nothing Then iSCVariancePercentSC = _HRVAReportConfiguration.RepSlChgHRVariancePercentThreshold
 
-                rpPeriodIntervalG = New ReportParameter("PeriodLevel", CStr(sPeriodCdSC.Trim))
+                rpPeriodIntervalG = New ReportParameter("PeriodLevel", sPeriodCdSC.Trim)
                 rpNbrPeriodsG = New ReportParameter("NbrPeriods", CStr(iNumPeriod))
                 rpHRPercentThresholdA = New ReportParameter("HRPctThreshold", CStr(iSCVariancePercentSC))
                 _ReportName = "VM_EBT_HRVA_SalesChange"
@@ -644,7 +642,6 @@ Public Class ReportViewerView
             Me.ReportViewer1.ShowBackButton = False
             Me.ReportViewer1.ShowDocumentMapButton = False
             Me.ReportViewer1.ProcessingMode = ProcessingMode.Remote
-            Dim frmReportView = New TALMEBEX.ReportViewModule.ReportViewerView()
             Me.ReportViewer1.ServerReport.ReportPath = My.Settings.ReportPath & _ReportName
             Me.ReportViewer1.ServerReport.ReportServerUrl = New System.Uri(My.Settings.ReportServerUrl)
 
@@ -773,8 +770,7 @@ Public Class ReportViewerView
     ''' Report" gives "SalesChangeReport".
     ''' </summary>
     Private Function NameNoSpaces(ByVal nodeText As String) As String
-        Dim nNS As String = String.Empty
-        nNS = nodeText
+        Dim nNS As String = nodeText
         Do Until nNS.IndexOf(" ") = -1
             nNS = nNS.Remove(nNS.IndexOf(" "), 1)
         Loop
